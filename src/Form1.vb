@@ -93,8 +93,7 @@ Public Class NumbersInRowSelectors
     ''' </summary>
     Public Function BeforeCreateChildElements(ByVal parent As UIElement) As Boolean Implements IUIElementCreationFilter.BeforeCreateChildElements
         If TypeOf parent Is RowSelectorUIElement Then
-            Dim rowSelector As RowSelectorUIElement = CType(parent, RowSelectorUIElement)
-            Dim row As UltraGridRow = CType(rowSelector.GetContext(GetType(UltraGridRow)), UltraGridRow)
+            Dim row As UltraGridRow = CType(parent.GetContext(GetType(UltraGridRow)), UltraGridRow)
             ' Index is zero-based within its rows collection, so the first row shows 0.
             Dim index As Integer = row.Index
             Dim textElement As TextUIElement
